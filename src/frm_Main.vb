@@ -173,7 +173,7 @@ Public Class frm_Main
     Public Sub SaveScreenshot()
         ' Colons are replaced because they are not allowed in Windows file names.
         Dim Filename As String = LastDate & " " & RemoveDopplePoints(LastTime) & " Level " & LastLevel & ".jpg"
-        Filename = txt_ScreenshotDirectory.Text & "\" & Filename
+        Filename = IO.Path.Combine(txt_ScreenshotDirectory.Text, Filename)
 
 
         If chk_SaveScreenshots.Checked = False Then Exit Sub
