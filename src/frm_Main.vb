@@ -87,12 +87,13 @@ Public Class frm_Main
         ' Each frame is 4 bytes: &HA0, level high byte, level low byte, PWM byte. Any byte other
         ' than &HA0 at the head is dropped one at a time until frames line up again. A partial
         ' frame stays in Array until the next DataReceived.
+        Dim NewReading As Boolean = False
         Do While Array.Count >= 4
 
             Dim Command As Byte = Array(0)
 
             If Command = &HA0 Then
-
+                NewReading = True
                 ExpandArray(Of PortBlitzValues)(Values)
                 ' The level is a big-endian 16-bit value from 0 to 65535. For example, bytes &H03
                 ' and &HE8 give 3*256+232 = 1000.
@@ -134,7 +135,7 @@ Public Class frm_Main
             Next
             lst_RecordedValues.SelectedIndex = lst_RecordedValues.Items.Count - 1
             lst_RecordedValues.EndUpdate()
-            SaveScreenshot()
+            If NewReading Then SaveScreenshot()
         End If
     End Sub
 
@@ -188,14 +189,15 @@ Public Class frm_Main
     End Sub
 
     Private Sub CreateScreenshot(ByVal Control As Control, ByVal Filename As String)
-        Dim bmp As New Bitmap(Control.Width, Control.Height)
-        Using g As Graphics = Graphics.FromImage(bmp)
-            ' This copies screen pixels at the control's position, so whatever is shown on top of
-            ' the map ends up in the image.
-            g.CopyFromScreen(Control.PointToScreen(New Point(0, 0)), New Point(0, 0), New Size(Control.Width, Control.Height))
-        End Using
+        Using bmp As New Bitmap(Control.Width, Control.Height)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                ' This copies screen pixels at the control's position, so whatever is shown on top of
+                ' the map ends up in the image.
+                g.CopyFromScreen(Control.PointToScreen(New Point(0, 0)), New Point(0, 0), New Size(Control.Width, Control.Height))
+            End Using
 
-        bmp.Save(Filename, System.Drawing.Imaging.ImageFormat.Jpeg)
+            bmp.Save(Filename, System.Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
     End Sub
 
     Public Function RemoveDopplePoints(ByVal stringg As String) As String

@@ -14,7 +14,10 @@ Public Class ScreenshotTests
     <Fact>
     Public Sub ReadingSavesJpegNamedAfterItInNewFolder()
         Using detector As New Detector("/dev/ttyUSB92"), form = OpenSavingForm("/dev/ttyUSB92")
-            detector.Send("A0 03 E9 10")
+            ' A partial first frame is no reading yet, so nothing is saved until the rest arrives.
+            detector.Send("A0 03")
+            Assert.False(Detector.WaitFor(Function() IO.Directory.Exists(Folder), 1))
+            detector.Send("E9 10")
             Assert.True(Detector.WaitFor(Function() form.lst_RecordedValues.Items.Count = 1))
             Dim stamp = form.lst_RecordedValues.Items(0).ToString().Substring(0, 19).Replace(":", "_")
             Dim file = Assert.Single(IO.Directory.GetFiles(Folder))
