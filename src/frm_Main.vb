@@ -41,8 +41,8 @@ Public Class frm_Main
     Private Sub btn_OpenPort_Click(sender As System.Object, e As System.EventArgs) Handles btn_OpenPort.Click
         ' The button caption doubles as the open/closed state, so both texts must match exactly.
         If btn_OpenPort.Text = "Open Port" Then
-            SerialPort.PortName = cob_AvailablePorts.SelectedItem
             Try
+                SerialPort.PortName = cob_AvailablePorts.SelectedItem
                 SerialPort.Open()
                 btn_OpenPort.Text = "Close Port"
                 Array = {}
@@ -58,9 +58,9 @@ Public Class frm_Main
     End Sub
     Private Sub SerialPort_DataReceived(sender As System.Object, e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort.DataReceived
         If Me.InvokeRequired Then
-            ' DataReceived runs on a worker thread. Invoke moves the work to the UI thread, so
+            ' DataReceived runs on a worker thread. BeginInvoke moves the work to the UI thread, so
             ' controls, Array and Values are only touched there and calls run one at a time.
-            Me.Invoke(Sub() AddToArray())
+            Me.BeginInvoke(Sub() If SerialPort.IsOpen Then AddToArray())
         Else
             AddToArray()
         End If

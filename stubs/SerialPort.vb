@@ -56,6 +56,12 @@ Namespace Global.System.IO.Ports
             CloseDevice(fd)
         End Sub
 
+        Public ReadOnly Property IsOpen As Boolean
+            Get
+                Return Reader IsNot Nothing
+            End Get
+        End Property
+
         Public ReadOnly Property BytesToRead As Integer
             Get
                 SyncLock Received
