@@ -76,12 +76,12 @@ Public Class frm_Main
     Public Sub AddToArray()
 
         Dim BytesToRead As Integer = SerialPort.BytesToRead
-        Dim Arrayyy(BytesToRead - 1) As Byte
-        SerialPort.Read(Arrayyy, 0, BytesToRead)
+        Dim ReceivedBytes(BytesToRead - 1) As Byte
+        SerialPort.Read(ReceivedBytes, 0, BytesToRead)
 
-        For a = 0 To UBound(Arrayyy)
+        For a = 0 To UBound(ReceivedBytes)
             ExpandArray(Of Byte)(Array)
-            Array(UBound(Array)) = Arrayyy(a)
+            Array(UBound(Array)) = ReceivedBytes(a)
         Next
 
         ' Each frame is 4 bytes: &HA0, level high byte, level low byte, PWM byte. Any byte other
@@ -140,12 +140,12 @@ Public Class frm_Main
     End Sub
 
 
-    Sub ExpandArray(Of T)(ByRef Arrayy() As T)
-        If IsNothing(Arrayy) Then
+    Sub ExpandArray(Of T)(ByRef Items() As T)
+        If IsNothing(Items) Then
             ' An empty array has UBound -1, so the ReDim below yields exactly one element.
-            ReDim Arrayy(-1)
+            ReDim Items(-1)
         End If
-        ReDim Preserve Arrayy(UBound(Arrayy) + 1)
+        ReDim Preserve Items(UBound(Items) + 1)
     End Sub
 
     Sub RemoveAt(Of T)(ByRef a As T(), ByVal index As Integer)
@@ -173,7 +173,7 @@ Public Class frm_Main
 
     Public Sub SaveScreenshot()
         ' Colons are replaced because they are not allowed in Windows file names.
-        Dim Filename As String = LastDate & " " & RemoveDopplePoints(LastTime) & " Level " & LastLevel & ".jpg"
+        Dim Filename As String = LastDate & " " & RemoveColons(LastTime) & " Level " & LastLevel & ".jpg"
         Filename = IO.Path.Combine(txt_ScreenshotDirectory.Text, Filename)
 
 
@@ -200,8 +200,8 @@ Public Class frm_Main
         End Using
     End Sub
 
-    Public Function RemoveDopplePoints(ByVal stringg As String) As String
-        Return stringg.Replace(":", "_")
+    Public Function RemoveColons(ByVal Value As String) As String
+        Return Value.Replace(":", "_")
     End Function
 
 End Class
